@@ -4,6 +4,7 @@
    the form as WM_HOTKEY through Mono's X11 message atom. */
 #include <X11/Xlib.h>
 #include <X11/keysym.h>
+#include <poll.h>
 #include <pthread.h>
 #include <stdlib.h>
 #include <string.h>
@@ -67,28 +68,31 @@ static int on_error(Display *d, XErrorEvent *error)
     return 0;
 }
 
+/* The display is used under hotkeys_lock only, so that no call waits on it in another thread. */
 static void *listen_for_hotkeys(void *unused)
 {
     XEvent event;
+    struct pollfd connection = { ConnectionNumber(display), POLLIN, 0 };
     for (;;) {
-        XNextEvent(display, &event);
-        if (event.type != KeyPress)
-            continue;
+        poll(&connection, 1, 100);
         pthread_mutex_lock(&hotkeys_lock);
-        for (int i = 0; i < MAX_HOTKEYS; i++)
-            if (hotkeys[i].hwnd && hotkeys[i].keycode == event.xkey.keycode
-                && hotkeys[i].modifiers == (event.xkey.state & ~(LockMask | Mod2Mask))) {
-                XEvent message = { 0 };
-                message.xclient.type = ClientMessage;
-                message.xclient.window = hotkeys[i].hwnd;
-                message.xclient.message_type = post_message_atom;
-                message.xclient.format = 32;
-                message.xclient.data.l[0] = hotkeys[i].hwnd;
-                message.xclient.data.l[1] = WM_HOTKEY;
-                message.xclient.data.l[2] = hotkeys[i].id;
-                XSendEvent(display, hotkeys[i].hwnd, False, NoEventMask, &message);
-                XFlush(display);
-            }
+        while (XPending(display)) {
+            XNextEvent(display, &event);
+            for (int i = 0; event.type == KeyPress && i < MAX_HOTKEYS; i++)
+                if (hotkeys[i].hwnd && hotkeys[i].keycode == event.xkey.keycode
+                    && hotkeys[i].modifiers == (event.xkey.state & ~(LockMask | Mod2Mask))) {
+                    XEvent message = { 0 };
+                    message.xclient.type = ClientMessage;
+                    message.xclient.window = hotkeys[i].hwnd;
+                    message.xclient.message_type = post_message_atom;
+                    message.xclient.format = 32;
+                    message.xclient.data.l[0] = hotkeys[i].hwnd;
+                    message.xclient.data.l[1] = WM_HOTKEY;
+                    message.xclient.data.l[2] = hotkeys[i].id;
+                    XSendEvent(display, hotkeys[i].hwnd, False, NoEventMask, &message);
+                    XFlush(display);
+                }
+        }
         pthread_mutex_unlock(&hotkeys_lock);
     }
     return unused;
@@ -108,14 +112,13 @@ static void grab(int i, int on)
 int RegisterHotKey(void *hwnd, int id, int fsModifiers, int vk)
 {
     pthread_t listener;
-    int free_slot = -1, registered = 0;
+    int slot = -1, held = 0, registered = 0;
     /* MOD_ALT, MOD_CONTROL, MOD_SHIFT, MOD_WIN */
     unsigned int modifiers = (fsModifiers & 1 ? Mod1Mask : 0) | (fsModifiers & 2 ? ControlMask : 0)
                              | (fsModifiers & 4 ? ShiftMask : 0) | (fsModifiers & 8 ? Mod4Mask : 0);
     if (vk < 0x60 || vk > 0x69)
         return 0;
     if (!display) {
-        XInitThreads();
         if (!(display = XOpenDisplay(NULL)))
             return 0;
         post_message_atom = XInternAtom(display, "_SWF_PostMessageAtom", False);
@@ -124,23 +127,24 @@ int RegisterHotKey(void *hwnd, int id, int fsModifiers, int vk)
     }
     KeyCode keycode = XKeysymToKeycode(display, XK_KP_0 + (vk - 0x60));
     pthread_mutex_lock(&hotkeys_lock);
-    for (int i = MAX_HOTKEYS - 1; i >= 0; i--)
-        if (!hotkeys[i].hwnd)
-            free_slot = i;
-        else if (hotkeys[i].keycode == keycode && hotkeys[i].modifiers == modifiers)
-            free_slot = MAX_HOTKEYS;
-    if (free_slot >= 0 && free_slot < MAX_HOTKEYS) {
-        hotkeys[free_slot].hwnd = (Window)hwnd;
-        hotkeys[free_slot].id = id;
-        hotkeys[free_slot].keycode = keycode;
-        hotkeys[free_slot].modifiers = modifiers;
+    for (int i = 0; i < MAX_HOTKEYS; i++)
+        if (!hotkeys[i].hwnd) {
+            if (slot < 0)
+                slot = i;
+        } else if (hotkeys[i].keycode == keycode && hotkeys[i].modifiers == modifiers)
+            held = 1;
+    if (slot >= 0 && !held) {
+        hotkeys[slot].hwnd = (Window)hwnd;
+        hotkeys[slot].id = id;
+        hotkeys[slot].keycode = keycode;
+        hotkeys[slot].modifiers = modifiers;
         grab_failed = 0;
-        grab(free_slot, 1);
+        grab(slot, 1);
         XSync(display, False);
         if (grab_failed) {
             /* another program holds the key */
-            grab(free_slot, 0);
-            hotkeys[free_slot].hwnd = 0;
+            grab(slot, 0);
+            hotkeys[slot].hwnd = 0;
         }
         registered = !grab_failed;
     }
