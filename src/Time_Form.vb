@@ -77,7 +77,7 @@ Public Class Time_Form
 
     Private Sub Minus1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Minus1.Click
         '- 0,5
-        TimeOfDay = TimeOfDay.Add(TimeSpan.FromMilliseconds(-20))
+        TimeOfDay = Now.Add(TimeSpan.FromMilliseconds(-500))
         ' The label text is the running total; it is converted to Double and back with the current
         ' culture's decimal separator.
         Dim shift As Double = CommonShift.Text
@@ -90,7 +90,7 @@ Public Class Time_Form
 
     Private Sub Plus1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Plus1.Click
         '+ 1
-        TimeOfDay = TimeOfDay.Add(TimeSpan.FromMilliseconds(1600))
+        TimeOfDay = Now.Add(TimeSpan.FromMilliseconds(1000))
         Dim shift As Double = CommonShift.Text
         shift = shift + 1
         CommonShift.Text = shift
@@ -105,7 +105,7 @@ Public Class Time_Form
 
     Private Sub Minus02_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Minus02.Click
         '- 0,2
-        TimeOfDay = TimeOfDay.Add(TimeSpan.FromMilliseconds(280))
+        TimeOfDay = Now.Add(TimeSpan.FromMilliseconds(-200))
         Dim shift As Double = CommonShift.Text
         shift = shift - 0.2
         CommonShift.Text = shift
@@ -114,7 +114,7 @@ Public Class Time_Form
 
     Private Sub Plus02_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Plus02.Click
         '+ 0,2
-        TimeOfDay = TimeOfDay.Add(TimeSpan.FromMilliseconds(650))
+        TimeOfDay = Now.Add(TimeSpan.FromMilliseconds(200))
         Dim shift As Double = CommonShift.Text
         shift = shift + 0.2
         CommonShift.Text = shift

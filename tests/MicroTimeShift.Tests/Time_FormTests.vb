@@ -100,13 +100,15 @@ Public Class Time_FormTests
     Public Sub StepButtonsSetTheClockAndMoveTheTotal()
         Dim form As Time_Form = ShownForm()
         Try
-            For Each [step] As Object() In {({form.Plus1, "1", 600}), ({form.Minus1, "0.5", 980}), ({form.Plus02, "0.7", 650}), ({form.Minus02, "0.5", 280})}
+            ' Each click moves the clock by its step from wherever it is within a second, a second click too.
+            For Each [step] As Object() In {({form.Plus1, "1", 1000}), ({form.Minus1, "0.5", -500}), ({form.Plus02, "0.7", 200}), ({form.Plus02, "0.9", 200}), ({form.Minus02, "0.7", -200})}
                 Dim button As Button = [step](0)
                 button.Focus()
+                Dim before As TimeSpan = Now.TimeOfDay
                 Dim clockSet As TimeSpan = TimeSpan.Parse(PrintedBy(AddressOf button.PerformClick).Trim(), CultureInfo.InvariantCulture)
                 Assert.Equal([step](1), form.CommonShift.Text)
-                Assert.Equal([step](2), clockSet.Milliseconds)
-                Assert.InRange((clockSet - TimeOfDay.TimeOfDay).TotalSeconds, -2, 2)
+                Dim missedBy As Double = (clockSet - before).TotalMilliseconds - [step](2)
+                Assert.InRange(missedBy, -1, 100)
                 Assert.True(form.UnFocusBtn.Focused)
             Next
         Finally
