@@ -23,7 +23,7 @@ Partial Class Time_Form
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Time_Form))
-        Me.Minus1 = New System.Windows.Forms.Button()
+        Me.Minus05 = New System.Windows.Forms.Button()
         Me.CommonShift = New System.Windows.Forms.Label()
         Me.Minus02 = New System.Windows.Forms.Button()
         Me.Plus02 = New System.Windows.Forms.Button()
@@ -32,20 +32,20 @@ Partial Class Time_Form
         Me.UnFocusBtn = New System.Windows.Forms.Button()
         Me.SuspendLayout()
         '
-        'Minus1
+        'Minus05
         '
-        Me.Minus1.BackColor = System.Drawing.SystemColors.Control
-        Me.Minus1.FlatAppearance.BorderColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
-        Me.Minus1.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.Minus1.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
-        Me.Minus1.ForeColor = System.Drawing.Color.FromArgb(CType(CType(236, Byte), Integer), CType(CType(236, Byte), Integer), CType(CType(236, Byte), Integer))
-        Me.Minus1.Image = CType(resources.GetObject("Minus1.Image"), System.Drawing.Image)
-        Me.Minus1.Location = New System.Drawing.Point(0, 0)
-        Me.Minus1.Name = "Minus1"
-        Me.Minus1.Size = New System.Drawing.Size(61, 28)
-        Me.Minus1.TabIndex = 2
-        Me.Minus1.Text = "- 0,5"
-        Me.Minus1.UseVisualStyleBackColor = False
+        Me.Minus05.BackColor = System.Drawing.SystemColors.Control
+        Me.Minus05.FlatAppearance.BorderColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.Minus05.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Minus05.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
+        Me.Minus05.ForeColor = System.Drawing.Color.FromArgb(CType(CType(236, Byte), Integer), CType(CType(236, Byte), Integer), CType(CType(236, Byte), Integer))
+        Me.Minus05.Image = CType(resources.GetObject("Minus05.Image"), System.Drawing.Image)
+        Me.Minus05.Location = New System.Drawing.Point(0, 0)
+        Me.Minus05.Name = "Minus05"
+        Me.Minus05.Size = New System.Drawing.Size(61, 28)
+        Me.Minus05.TabIndex = 2
+        Me.Minus05.Text = "- 0,5"
+        Me.Minus05.UseVisualStyleBackColor = False
         '
         'CommonShift
         '
@@ -136,7 +136,7 @@ Partial Class Time_Form
         Me.Controls.Add(Me.Plus1)
         Me.Controls.Add(Me.Plus02)
         Me.Controls.Add(Me.Minus02)
-        Me.Controls.Add(Me.Minus1)
+        Me.Controls.Add(Me.Minus05)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Fixed3D
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Location = New System.Drawing.Point(210, 185)
@@ -148,7 +148,7 @@ Partial Class Time_Form
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents Minus1 As System.Windows.Forms.Button
+    Friend WithEvents Minus05 As System.Windows.Forms.Button
     Friend WithEvents CommonShift As System.Windows.Forms.Label
     Friend WithEvents Minus02 As System.Windows.Forms.Button
     Friend WithEvents Plus02 As System.Windows.Forms.Button

@@ -59,7 +59,7 @@ Public Class Time_Form
                         ' PerformClick sends hotkeys through the same handlers as the buttons.
                         Me.Null.PerformClick()
                     Case GlobalFindAtom(HOTKEY_4)
-                        Me.Minus1.PerformClick()
+                        Me.Minus05.PerformClick()
                     Case GlobalFindAtom(HOTKEY_1)
                         Me.Minus02.PerformClick()
                     Case GlobalFindAtom(HOTKEY_6)
@@ -75,7 +75,7 @@ Public Class Time_Form
     End Sub
 
 
-    Private Sub Minus1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Minus1.Click
+    Private Sub Minus05_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Minus05.Click
         '- 0,5
         TimeOfDay = Now.Add(TimeSpan.FromMilliseconds(-500))
         ' The label text is the running total; it is converted to Double and back with the current

@@ -53,10 +53,10 @@ Public Class Time_FormTests
             Assert.True(form.TopMost)
             Assert.Equal("MicroTimeShift", form.Text.Trim())
             Assert.Equal({"- 0,5", "+ 1", "- 0,2", "+ 0,2", "Q"},
-                         {form.Minus1.Text, form.Plus1.Text, form.Minus02.Text, form.Plus02.Text, form.Null.Text})
+                         {form.Minus05.Text, form.Plus1.Text, form.Minus02.Text, form.Plus02.Text, form.Null.Text})
             Assert.Equal("0", form.CommonShift.Text)
             ' The placeholders have the designed sizes; the form scales its controls to the font.
-            For Each button As Button In {form.Minus1, form.Plus1, form.Minus02, form.Plus02}
+            For Each button As Button In {form.Minus05, form.Plus1, form.Minus02, form.Plus02}
                 Assert.Equal(New Drawing.Size(61, 28), button.Image.Size)
             Next
             Assert.Equal(New Drawing.Size(68, 28), form.Null.Image.Size)
@@ -101,7 +101,7 @@ Public Class Time_FormTests
         Dim form As Time_Form = ShownForm()
         Try
             ' Each click moves the clock by its step from wherever it is within a second, a second click too.
-            For Each [step] As Object() In {({form.Plus1, "1", 1000}), ({form.Minus1, "0.5", -500}), ({form.Plus02, "0.7", 200}), ({form.Plus02, "0.9", 200}), ({form.Minus02, "0.7", -200})}
+            For Each [step] As Object() In {({form.Plus1, "1", 1000}), ({form.Minus05, "0.5", -500}), ({form.Plus02, "0.7", 200}), ({form.Plus02, "0.9", 200}), ({form.Minus02, "0.7", -200})}
                 Dim button As Button = [step](0)
                 button.Focus()
                 Dim before As TimeSpan = Now.TimeOfDay
